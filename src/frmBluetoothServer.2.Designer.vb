@@ -1,0 +1,4 @@
+Partial Class frmBluetoothServer
+    Inherits System.Windows.Forms.Form
+
+End Class
