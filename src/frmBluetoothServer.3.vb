@@ -229,8 +229,6 @@ NextInList:
     End Sub
 
 
-    Private Delegate Sub ClearDevInfoCallback()
-
     Private Sub ClearDevicesInfoBoxes()
         ' InvokeRequired required compares the thread ID of the
         ' calling thread to the thread ID of the creating thread.
@@ -248,8 +246,6 @@ NextInList:
             lblDevAuthent.Text = ""
         End If
     End Sub
-
-    Private Delegate Sub ClearRadioInfoCallback()
 
     Private Sub ClearRadioInfoBoxes()
         ' InvokeRequired required compares the thread ID of the
@@ -298,8 +294,6 @@ NextInList:
     End Sub
 
 
-    Private Delegate Sub RefreshDevLstCallback()
-
     Private Sub RefreshDevicesList()
         On Error Resume Next
         Dim j As Integer
@@ -337,8 +331,6 @@ NextInList:
     End Sub
 
 
-    Private Delegate Sub TdiscoverCallback(ByVal [text] As String)
-
     Private Sub UpdateLblTdiscover(ByVal text As String)
         ' InvokeRequired required compares the thread ID of the
         ' calling thread to the thread ID of the creating thread.
@@ -350,8 +342,6 @@ NextInList:
             Me.lblTdiscover.Text = text
         End If
     End Sub
-
-    Private Delegate Sub cbDevicesCallback(ByVal datasource As Object)
 
     Private Sub UpdateCbDevices(ByVal datasource As Object)
         ' InvokeRequired required compares the thread ID of the
