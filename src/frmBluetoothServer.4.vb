@@ -23,7 +23,7 @@ Partial Public Class frmBluetoothServer
             ' write the content to the stream 
             Using wr As IO.StreamWriter = New IO.StreamWriter(rs)
                 ' Write your content.
-                wr.WriteLine("sam is cool")
+                wr.WriteLine(filetext)
             End Using
         End Using
         ' GetResponse completes the push with the content written to the request stream.
