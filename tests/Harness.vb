@@ -106,12 +106,12 @@ Public MustInherit Class ProgramTest
     End Function
 
     ''' <summary>Acts on the first visible form of type T once a modal loop shows it.</summary>
-    Protected Shared Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
+    Protected Shared Sub WhenShown(Of T As Form)(ByVal act As Action(Of T), Optional ByVal typeName As String = Nothing)
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
         Dim done As Boolean
         AddHandler timer.Tick, Sub()
                                    If done Then timer.Stop() : timer.Dispose() : Exit Sub
-                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
+                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso (typeName Is Nothing OrElse x.GetType().Name = typeName))
                                    If f Is Nothing Then Exit Sub
                                    done = True
                                    act(f)
@@ -123,19 +123,21 @@ Public MustInherit Class ProgramTest
     Protected Shared Function NextMessageBox() As Func(Of String)
         Dim text As String = Nothing
         WhenShown(Of Form)(Sub(f)
-                               If f.GetType().Name <> "MessageBoxForm" Then Exit Sub
                                text = f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                                f.Close()
-                           End Sub)
+                           End Sub, "MessageBoxForm")
         Return Function() text
     End Function
 
     ''' <summary>Picks a file in the next Open dialog, as a user types its name and presses Open.</summary>
     Protected Shared Sub PickFile(ByVal file As String)
         WhenShown(Of Form)(Sub(f)
+                               ' Open pressed while Mono's dialog still fills its file list never returns.
+                               Thread.Sleep(1000)
+                               Application.DoEvents()
                                f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
                                f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-                           End Sub)
+                           End Sub, "DialogForm")
     End Sub
 
     ''' <summary>Makes another radio in the air, as BLUETOOTH_RADIO does for another copy of the program.</summary>
