@@ -47,11 +47,6 @@ Public Class frmServerOptions
         ReadValues()
     End Sub
 
-    Private Sub frmServerOptions_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        On Error Resume Next
-        BTsettings = Nothing
-    End Sub
-
     Private Sub ReadValues()
         Try
             With BTsettings

@@ -224,11 +224,6 @@ Public Class frmSettings
         txtOutboxFolderPath.Text = BTsettings.OutboxFolderPath
     End Sub
 
-    Private Sub frmSettings_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        On Error Resume Next
-        BTsettings = Nothing
-    End Sub
-
     'MENU OK BUTTON CLICK
     'Programm the ending actions for this form
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click

@@ -27,10 +27,16 @@ Public MustInherit Class ProgramTest
     Private Shared ReadOnly Keys() As String = {"Software\DORLALIA Software Co\BlueMarket lite", "Software\QuavoVel\BlueMarket lite",
         "Software\Microsoft\.NETFramework\PP", "Software\Microsoft\Windows\CurrentVersion\Run", "SOFTWARE\Microsoft\PCHealth\ErrorReporting"}
     Private ReadOnly saved As New List(Of Tuple(Of String, String, Object, RegistryValueKind))
+    Private ReadOnly absent As New List(Of String)
     Private ReadOnly listeners As New List(Of ObexListener)
 
     Protected Sub New()
         For Each key In Keys
+            Dim parts = key.Split("\"c)
+            For n = 1 To parts.Length
+                Dim path = String.Join("\", parts.Take(n))
+                If Registry.LocalMachine.OpenSubKey(path) Is Nothing AndAlso Not absent.Contains(path) Then absent.Add(path)
+            Next
             Save(key)
             Registry.LocalMachine.DeleteSubKeyTree(key, False)
         Next
@@ -58,27 +64,43 @@ Public MustInherit Class ProgramTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If form IsNot Nothing Then
-            ' The program's own Stop items end its threads; closing the form would run End.
-            If form.mnuBtRadioReceiveStop.Enabled Then form.mnuBtRadioReceiveStop.PerformClick()
-            If form.mnuServerStop.Enabled Then form.mnuServerStop.PerformClick()
-            Global.Bluetooth_server.My.MyProject.Forms.frmBluetoothServer = Nothing
-        End If
-        For Each f In Application.OpenForms.Cast(Of Form).ToList()
-            f.Dispose()
-        Next
-        For Each l In listeners
-            l.Stop()
-        Next
-        For Each key In Keys
-            Registry.LocalMachine.DeleteSubKeyTree(key, False)
-        Next
-        For Each v In saved
-            Using k = Registry.LocalMachine.CreateSubKey(v.Item1)
-                If v.Item2 IsNot Nothing Then k.SetValue(v.Item2, v.Item3, v.Item4)
-            End Using
-        Next
+        Try
+            If form IsNot Nothing Then
+                ' Closing the form would run End, so the program's own Stop items end its threads, once
+                ' its transfers are done, and they finish their last calls to the form before it goes.
+                Eventually(Function()
+                               Dim open = CType(Field(form, "BTConnections"), frmBluetoothServer.sConnections)
+                               Return open.Send.Open = 0 AndAlso open.Receive.Open = 0 AndAlso open.Discover.Open = 0
+                           End Function)
+                If form.mnuBtRadioReceiveStop.Enabled Then form.mnuBtRadioReceiveStop.PerformClick()
+                If form.mnuServerStop.Enabled Then form.mnuServerStop.PerformClick()
+                Eventually(Function() {"thrListener", "thrDiscovering", "thrSending"}.All(Function(name) Not If(CType(Field(form, name), Thread)?.IsAlive, False)))
+                Global.Bluetooth_server.My.MyProject.Forms.frmBluetoothServer = Nothing
+            End If
+            For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                f.Dispose()
+            Next
+            For Each l In listeners
+                l.Stop()
+            Next
+        Finally
+            For Each key In Keys
+                Registry.LocalMachine.DeleteSubKeyTree(key, False)
+            Next
+            For Each v In saved
+                Using k = Registry.LocalMachine.CreateSubKey(v.Item1)
+                    If v.Item2 IsNot Nothing Then k.SetValue(v.Item2, v.Item3, v.Item4)
+                End Using
+            Next
+            For Each path In absent.OrderByDescending(Function(p) p.Length)
+                If Registry.LocalMachine.OpenSubKey(path)?.SubKeyCount = 0 Then Registry.LocalMachine.DeleteSubKey(path)
+            Next
+        End Try
     End Sub
+
+    Protected Shared Function Field(ByVal owner As Object, ByVal name As String) As Object
+        Return owner.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner)
+    End Function
 
     ''' <summary>The main form as My.MyApplication's OnCreateMainForm makes it, shown as Run shows it.</summary>
     Protected Function Start() As frmBluetoothServer
@@ -119,12 +141,13 @@ Public MustInherit Class ProgramTest
         timer.Start()
     End Sub
 
-    ''' <summary>Closes the next message box and hands back its text.</summary>
-    Protected Shared Function NextMessageBox() As Func(Of String)
+    ''' <summary>Answers the next message box with the button named answer (closes it when none is) and hands back its caption and text.</summary>
+    Protected Shared Function NextMessageBox(Optional ByVal answer As String = Nothing) As Func(Of String)
         Dim text As String = Nothing
         WhenShown(Of Form)(Sub(f)
                                text = f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                               f.Close()
+                               Dim button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = answer)
+                               If button Is Nothing Then f.Close() Else button.PerformClick()
                            End Sub, "MessageBoxForm")
         Return Function() text
     End Function
@@ -183,6 +206,11 @@ Public MustInherit Class ProgramTest
         request.ReadFile(file)
         Return Await(Function() request.GetResponse().StatusCode)
     End Function
+
+    ''' <summary>Clicks a link label as the mouse does; it has no PerformClick.</summary>
+    Protected Shared Sub Click(ByVal link As LinkLabel)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(link, {EventArgs.Empty})
+    End Sub
 
     Protected Function Log() As String
         Dim file = Path.Combine(AppPath, "ServerLog.txt")

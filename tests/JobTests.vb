@@ -167,4 +167,36 @@ Public Class JobTests
         Assert.False(form.tDiscoverDevices.Enabled)
     End Sub
 
+    <Fact>
+    Public Sub DemoLimit_RefusesTheNextTransferPast500KB()
+        Receiver(RadioB, &H20C, Phone)
+        Start()
+        form.btnDiscover.PerformClick()
+        PickFile(SampleFile("movie.3gp", 600000))
+        form.btnSend.PerformClick()
+        Assert.True(IO.File.Exists(Path.Combine(Phone, "movie.3gp")))
+
+        form.btnSend.PerformClick()
+        Assert.EndsWith("Demo version allow only 500KB of file transfer. Register to get full version!", CStr(form.lstLog.Items(0)))
+    End Sub
+
+    <Fact>
+    Public Sub FailedSend_IsWrittenToTheErrorLog()
+        AddRadio(RadioB, &H20C)
+        Start()
+        form.btnDiscover.PerformClick()
+        PickFile(SampleFile("card.vcf", 10))
+        form.btnSend.PerformClick()
+        Assert.EndsWith("Error sending.", CStr(form.lstLog.Items(0)))
+        Assert.Contains("Sending, Error sending., BadRequest", Log())
+        Assert.Contains("frmBluetoothServer_BtRadioSending, Error ", File.ReadAllText(Path.Combine(AppPath, "ErrorLog.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub ObexPushAddressString_PushesATextFileWithTheGivenNameAndText()
+        Receiver(RadioB, &H20C, Phone)
+        frmBluetoothServer.ObexPushAddressString(RadioB, "note.txt", "hello")
+        Assert.Equal("hello" & Environment.NewLine, File.ReadAllText(Path.Combine(Phone, "note.txt")))
+    End Sub
+
 End Class
