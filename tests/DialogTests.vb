@@ -63,7 +63,7 @@ Public Class DialogJobTests
 
     <Fact>
     Public Sub Settings_OKSavesEveryTabDefaultClearsEachAndProtectionNeedsBothFields()
-        Dim folder = Path.Combine(Path.GetTempPath(), "io-" & Guid.NewGuid().ToString("N"))
+        Dim folder = Path.Combine(Air, "io")
         Start()
         Dim errorReporting As Func(Of String) = Nothing
         WhenShown(Of frmSettings)(Sub(f)

@@ -21,6 +21,7 @@ Public MustInherit Class ProgramTest
     Protected ReadOnly AppPath As String = Application.StartupPath
     Protected ReadOnly Inbox As String = Path.Combine(Application.StartupPath, "Inbox")
     Protected ReadOnly Outbox As String = Path.Combine(Application.StartupPath, "Outbox")
+    ''' <summary>The air folder; the other devices' folders and the files to send are made in it too.</summary>
     Protected ReadOnly Air As String = Path.Combine(Path.GetTempPath(), "air-" & Guid.NewGuid().ToString("N"))
     Protected form As frmBluetoothServer
 
@@ -95,6 +96,7 @@ Public MustInherit Class ProgramTest
             For Each path In absent.OrderByDescending(Function(p) p.Length)
                 If Registry.LocalMachine.OpenSubKey(path)?.SubKeyCount = 0 Then Registry.LocalMachine.DeleteSubKey(path)
             Next
+            If Directory.Exists(Air) Then Directory.Delete(Air, True)
         End Try
     End Sub
 

@@ -9,7 +9,7 @@ Imports Bluetooth_server
 Public Class JobTests
     Inherits ProgramTest
 
-    Private ReadOnly Phone As String = Path.Combine(Path.GetTempPath(), "phone-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Phone As String = Path.Combine(Air, "phone")
 
     Private Function Discovered(ByVal address As String) As Boolean
         Dim found = AsRadio(RadioB, &H20C, Function() New BluetoothClient().DiscoverDevices())
@@ -17,7 +17,7 @@ Public Class JobTests
     End Function
 
     Private Function SampleFile(ByVal name As String, ByVal size As Integer) As String
-        Dim file = Path.Combine(Path.GetTempPath(), name)
+        Dim file = Path.Combine(Air, name)
         Dim bytes(size - 1) As Byte
         Call New Random(size).NextBytes(bytes)
         IO.File.WriteAllBytes(file, bytes)
@@ -25,8 +25,11 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub Start_ShowsRadioInfoUnregisteredTitleAndLogsLoaded()
+    Public Sub Start_ReadsSavedOptionsShowsRadioInfoUnregisteredTitleAndLogsLoaded()
+        Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket lite\Options").SetValue("Start server", True)
         Start()
+        Assert.Empty(Application.OpenForms.OfType(Of frmSplashScreen))
+        Assert.False(form.mnuServerStart.Enabled)
         Assert.True(form.Visible)
         Assert.Equal("Server", form.lblBTDeviceName.Text)
         Assert.Equal(RadioA, form.txtBTDeviceAddress.Text)
@@ -93,6 +96,8 @@ Public Class JobTests
         form.mnuBtRadioModePowerOff.PerformClick()
         Assert.True(form.mnuBtRadioModePowerOff.Checked)
         Assert.Equal(RadioMode.PowerOff, BluetoothRadio.PrimaryRadio.Mode)
+        form.btnDiscover.PerformClick()
+        Assert.EndsWith("Error in devices discover!", CStr(form.lstLog.Items(0)))
     End Sub
 
     <Fact>
@@ -164,7 +169,7 @@ Public Class JobTests
 
         form.mnuServerStop.PerformClick()
         Assert.True(form.mnuServerStart.Enabled)
-        Assert.False(form.tDiscoverDevices.Enabled)
+        Assert.True(Eventually(Function() Not CType(Field(form, "thrDiscovering"), Threading.Thread).IsAlive))
     End Sub
 
     <Fact>

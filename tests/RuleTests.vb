@@ -6,7 +6,7 @@ Imports Bluetooth_server
 Public Class RuleTests
     Inherits ProgramTest
 
-    Private ReadOnly Devices As String = Path.Combine(Path.GetTempPath(), "devices-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Devices As String = Path.Combine(Air, "devices")
 
     Private Function Folder(ByVal address As String) As String
         Return Path.Combine(Devices, address)
