@@ -85,6 +85,7 @@ Public MustInherit Class ProgramTest
                 l.Stop()
             Next
         Finally
+            Directory.SetCurrentDirectory(AppPath)
             For Each key In Keys
                 Registry.LocalMachine.DeleteSubKeyTree(key, False)
             Next
@@ -156,10 +157,11 @@ Public MustInherit Class ProgramTest
 
     ''' <summary>Picks a file in the next Open dialog, as a user types its name and presses Open.</summary>
     Protected Shared Sub PickFile(ByVal file As String)
+        ' The Send dialog opens in the current folder. Mono's dialog makes thumbnails of the images
+        ' there on another thread, and Open pressed before that ends never returns, so the dialog
+        ' opens in the folder of the file, which holds none.
+        Directory.SetCurrentDirectory(Path.GetDirectoryName(file))
         WhenShown(Of Form)(Sub(f)
-                               ' Open pressed while Mono's dialog still fills its file list never returns.
-                               Thread.Sleep(1000)
-                               Application.DoEvents()
                                f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
                                f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
                            End Sub, "DialogForm")
