@@ -36,11 +36,16 @@ Namespace Bluetooth.Net
             Return Path.Combine(Folder(), address.ToString() & ".radio")
         End Function
 
+        ''' <summary>The parts of BLUETOOTH_RADIO: address, name, class, manufacturer; Nothing when unset.</summary>
+        Private Function Setting() As String()
+            Dim text As String = Environment.GetEnvironmentVariable("BLUETOOTH_RADIO")
+            Return If(String.IsNullOrEmpty(text), Nothing, text.Split(","c))
+        End Function
+
         ''' <summary>The local radio from BLUETOOTH_RADIO, written into the air; Nothing when unset.</summary>
         Public Function LocalRadio() As RadioRecord
-            Dim setting As String = Environment.GetEnvironmentVariable("BLUETOOTH_RADIO")
-            If String.IsNullOrEmpty(setting) Then Return Nothing
-            Dim parts() As String = setting.Split(","c)
+            Dim parts() As String = Setting()
+            If parts Is Nothing Then Return Nothing
             Dim address As BluetoothAddress = BluetoothAddress.Parse(parts(0).Trim())
             SyncLock writeLock
                 Dim rec As RadioRecord = Read(address)
@@ -53,9 +58,13 @@ Namespace Bluetooth.Net
             End SyncLock
         End Function
 
+        ''' <summary>The local radio's address; its record is written only when the air lacks it.</summary>
         Public Function LocalAddress() As BluetoothAddress
-            Dim rec As RadioRecord = LocalRadio()
-            Return If(rec Is Nothing, Nothing, rec.Address)
+            Dim parts() As String = Setting()
+            If parts Is Nothing Then Return Nothing
+            Dim address As BluetoothAddress = BluetoothAddress.Parse(parts(0).Trim())
+            If Read(address) Is Nothing Then LocalRadio()
+            Return address
         End Function
 
         Private Function ParseNumber(ByVal text As String) As Integer

@@ -59,7 +59,7 @@ Namespace Bluetooth.Net.Bluetooth
 
         Public Shared ReadOnly Property IsSupported() As Boolean
             Get
-                Return Air.LocalRadio() IsNot Nothing
+                Return Air.LocalAddress() IsNot Nothing
             End Get
         End Property
 

@@ -92,13 +92,10 @@ Namespace Bluetooth.Net
             End Set
         End Property
 
-        Public Property ContentLength() As Long
+        Public ReadOnly Property ContentLength() As Long
             Get
                 Return m_ContentLength
             End Get
-            Set(ByVal value As Long)
-                m_ContentLength = value
-            End Set
         End Property
 
         Public Sub ReadFile(ByVal fileName As String)
