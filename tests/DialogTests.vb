@@ -11,7 +11,9 @@ Public Class DialogJobTests
         Dim settings As New clsBT
         settings.ConnectionTimeout = 5
         ' A device that takes pushes but never answers stays active until the connection times out.
-        AsRadio(RadioB, &H20C, Function() New ObexListener(ObexTransport.Bluetooth)).Start()
+        Dim silent = AsRadio(RadioB, &H20C, Function() New ObexListener(ObexTransport.Bluetooth))
+        silent.Start()
+        listeners.Add(silent)
         Start()
         form.mnuServerStart.PerformClick()
         Assert.True(Eventually(Function() form.lstActiveDevices.Items.Contains(RadioB)))

@@ -29,7 +29,8 @@ Public MustInherit Class ProgramTest
         "Software\Microsoft\.NETFramework\PP", "Software\Microsoft\Windows\CurrentVersion\Run", "SOFTWARE\Microsoft\PCHealth\ErrorReporting"}
     Private ReadOnly saved As New List(Of Tuple(Of String, String, Object, RegistryValueKind))
     Private ReadOnly absent As New List(Of String)
-    Private ReadOnly listeners As New List(Of ObexListener)
+    ''' <summary>The other radios' listeners, kept until the test ends and stopped then.</summary>
+    Protected ReadOnly listeners As New List(Of ObexListener)
 
     Protected Sub New()
         For Each key In Keys

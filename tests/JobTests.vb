@@ -156,15 +156,23 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub ServerStart_PushesTheWelcomeFileToTargetedDevicesUntilStopped()
-        Receiver(RadioB, &H20C, Phone)
-        Dim headset = Path.Combine(Phone, "headset")
+    Public Sub ServerStart_PushesTheWelcomeFileToPhonesComputersAndUncategorizedDevicesUntilStopped()
+        ' A smartphone (with service bits), a desktop computer and an uncategorized device are targets; a headset is not.
+        Dim targets = {RadioB, "00A0C6000004", "00A0C6000005"}
+        Dim classes = {&H5A020C, &H104, &H1F00}
+        For i = 0 To 2
+            Receiver(targets(i), classes(i), Path.Combine(Air, targets(i)))
+        Next
+        Dim headset = Path.Combine(Air, "headset")
         Receiver("00A0C6000003", &H404, headset)
         Start()
         form.mnuServerStart.PerformClick()
-        Assert.True(Eventually(Function() form.lstNotActiveDevices.Items.Contains(RadioB)))
-        Assert.Equal(IO.File.ReadAllBytes(Path.Combine(AppPath, "DORLALIA.jpg")), IO.File.ReadAllBytes(Path.Combine(Phone, "DORLALIA.jpg")))
+        Assert.True(Eventually(Function() form.lstNotActiveDevices.Items.Count = 3))
+        For Each address In targets
+            Assert.Equal(IO.File.ReadAllBytes(Path.Combine(AppPath, "DORLALIA.jpg")), IO.File.ReadAllBytes(Path.Combine(Air, address, "DORLALIA.jpg")))
+        Next
         Assert.Empty(Directory.GetFiles(headset))
+        Assert.DoesNotContain("00A0C6000003", form.lstActiveDevices.Items.Cast(Of String))
         Assert.False(form.mnuServerStart.Enabled)
 
         form.mnuServerStop.PerformClick()

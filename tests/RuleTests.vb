@@ -59,23 +59,6 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub Server_PushesToPhonesComputersAndUncategorizedDevicesOnly()
-        Dim classes = {&H104, &H1F00, &H5A020C, &H404}
-        Dim addresses = {"00A0C6000011", "00A0C6000012", "00A0C6000013", "00A0C6000014"}
-        For i = 0 To 3
-            Receiver(addresses(i), classes(i), Folder(addresses(i)))
-        Next
-        Start()
-        form.mnuServerStart.PerformClick()
-        Assert.True(Eventually(Function() form.lstNotActiveDevices.Items.Count = 3))
-        For i = 0 To 2
-            Assert.Equal({"DORLALIA.jpg"}, Pushed(addresses(i)))
-        Next
-        Assert.Empty(Pushed("00A0C6000014"))
-        Assert.DoesNotContain("00A0C6000014", form.lstActiveDevices.Items.Cast(Of String))
-    End Sub
-
-    <Fact>
     Public Sub Server_LeavesNotActiveDevicesAloneUntilThatListIsCleared()
         Receiver(RadioB, &H20C, Folder(RadioB))
         Dim welcome = Path.Combine(Folder(RadioB), "DORLALIA.jpg")
@@ -126,6 +109,8 @@ Public Class RuleTests
         PickFile(file)
         form.btnSend.PerformClick()
         Assert.Equal({"card.vcf"}, Pushed(RadioB))
+        ' The phone was asked for the PIN, so it keeps the pairing; this radio removes its own.
+        Assert.True(AsRadio(RadioB, &H20C, Function() New BluetoothDeviceInfo(Bluetooth.Net.BluetoothAddress.Parse(RadioA))).Authenticated)
         Assert.False(New BluetoothDeviceInfo(Bluetooth.Net.BluetoothAddress.Parse(RadioB)).Authenticated)
     End Sub
 

@@ -1,7 +1,8 @@
 ' Stand-in for OBEX push over Bluetooth, which needs a radio this machine lacks (see Air.vb): a
 ' push is a loopback TCP connection to the port that the air gives for the receiving radio. The
 ' sender writes its address, the PIN it pairs with ("" for none), the object's name and its
-' bytes; the receiver answers with one OBEX response code once it has stored the object.
+' bytes; the receiver records the pairing when a PIN came, and answers with one OBEX response
+' code once it has stored the object.
 Imports System.Collections.Generic
 Imports System.Globalization
 Imports System.IO
@@ -229,7 +230,10 @@ Namespace Bluetooth.Net
             Try
                 Dim reader As New BinaryReader(client.GetStream())
                 Dim sender As BluetoothAddress = BluetoothAddress.Parse(reader.ReadString())
-                reader.ReadString() ' the PIN: this radio pairs with any
+                ' This radio pairs with any PIN; a push that carries one leaves the pairing on both radios.
+                If reader.ReadString() <> "" Then
+                    Air.Update(m_local, Sub(r) If Not r.Paired.Contains(sender.ToString()) Then r.Paired.Add(sender.ToString()))
+                End If
                 Dim path As String = reader.ReadString()
                 Dim body() As Byte = reader.ReadBytes(CInt(reader.ReadInt64()))
                 Return New ObexListenerContext(New ObexListenerRequest(client, sender, path, body))
