@@ -133,6 +133,11 @@ Namespace Bluetooth.Net
             End SyncLock
         End Sub
 
+        ''' <summary>Records on a radio that it is paired with device, once.</summary>
+        Public Sub Pair(ByVal radio As BluetoothAddress, ByVal device As BluetoothAddress)
+            Update(radio, Sub(r) If Not r.Paired.Contains(device.ToString()) Then r.Paired.Add(device.ToString()))
+        End Sub
+
     End Module
 
 End Namespace

@@ -152,7 +152,7 @@ Namespace Bluetooth.Net
                     If answer < 0 Then Throw New WebException("The device " & target.ToString() & " closed the connection.", WebExceptionStatus.ConnectionClosed)
                     Dim status As ObexStatusCode = CType(answer, ObexStatusCode)
                     If status = ObexStatusCode.OK AndAlso pin <> "" Then
-                        Air.Update(m_sender, Sub(r) If Not r.Paired.Contains(target.ToString()) Then r.Paired.Add(target.ToString()))
+                        Air.Pair(m_sender, target)
                     End If
                     Return New ObexWebResponse(status)
                 End Using
@@ -232,7 +232,7 @@ Namespace Bluetooth.Net
                 Dim sender As BluetoothAddress = BluetoothAddress.Parse(reader.ReadString())
                 ' This radio pairs with any PIN; a push that carries one leaves the pairing on both radios.
                 If reader.ReadString() <> "" Then
-                    Air.Update(m_local, Sub(r) If Not r.Paired.Contains(sender.ToString()) Then r.Paired.Add(sender.ToString()))
+                    Air.Pair(m_local, sender)
                 End If
                 Dim path As String = reader.ReadString()
                 Dim body() As Byte = reader.ReadBytes(CInt(reader.ReadInt64()))
