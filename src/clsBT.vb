@@ -139,6 +139,7 @@ Public Class clsBT
             key = key.OpenSubKey("Software\DORLALIA Software Co\BlueMarket lite\Settings")
 
             ValueObject = key.GetValue("InboxFolderPath")
+            key.Close()
             ' With Option Strict off, a missing value (Nothing) compares equal to "", so an absent
             ' value and an empty one both fall back to the Inbox folder under the startup folder.
             ' For example, C:\App gives C:\App\Inbox.
@@ -165,6 +166,7 @@ Public Class clsBT
         key = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket lite\Settings")
 
         key.SetValue("InboxFolderPath", path)
+        key.Close()
 
     End Sub
 
@@ -179,6 +181,7 @@ Public Class clsBT
             key = key.OpenSubKey("Software\DORLALIA Software Co\BlueMarket lite\Settings")
 
             ValueObject = key.GetValue("OutboxFolderPath")
+            key.Close()
             If ValueObject <> "" Then
                 fReadOutboxFolderPath = ValueObject
             Else
@@ -200,6 +203,7 @@ Public Class clsBT
         key = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket lite\Settings")
 
         key.SetValue("OutboxFolderPath", path)
+        key.Close()
 
     End Sub
 
@@ -218,6 +222,7 @@ Public Class clsBT
             key = key.OpenSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
             ValueObject = key.GetValue("WelcomeFile")
+            key.Close()
             If ValueObject <> "" Then
                 fReadWelcomeFile = ValueObject
             Else
@@ -239,6 +244,7 @@ Public Class clsBT
         key = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
         key.SetValue("WelcomeFile", filepath)
+        key.Close()
 
     End Sub
 
@@ -253,6 +259,7 @@ Public Class clsBT
             key = key.OpenSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
             ValueObject = key.GetValue("QueryLength")
+            key.Close()
             If Not ValueObject Is Nothing Then
                 ' SetValue stores a TimeSpan as its text form, so 16 seconds is saved as
                 ' "00:00:16" and Parse reads it back. A malformed string throws and ends in the
@@ -278,6 +285,7 @@ Public Class clsBT
 
         ' TimeSpan is not a native registry type, so it is written as text through ToString.
         key.SetValue("QueryLength", period)
+        key.Close()
 
     End Sub
 
@@ -292,6 +300,7 @@ Public Class clsBT
             key = key.OpenSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
             ValueObject = key.GetValue("ShowHelpHints")
+            key.Close()
             If Not ValueObject Is Nothing Then
                 ' The value was written as the text "True" or "False", and the late-bound
                 ' conversion turns it back into a Boolean.
@@ -315,6 +324,7 @@ Public Class clsBT
         key = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
         key.SetValue("ShowHelpHints", show)
+        key.Close()
 
     End Sub
 
@@ -329,6 +339,7 @@ Public Class clsBT
             key = key.OpenSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
             ValueObject = key.GetValue("Connection Timeout")
+            key.Close()
             ' The timeout is written as an Integer, so it comes back as a number that converts
             ' directly.
             If Not ValueObject Is Nothing Then
@@ -352,6 +363,7 @@ Public Class clsBT
         key = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
         key.SetValue("Connection Timeout", period)
+        key.Close()
 
     End Sub
 
@@ -366,6 +378,7 @@ Public Class clsBT
             key = key.OpenSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
             ValueObject = key.GetValue("PIN")
+            key.Close()
             If ValueObject <> "" Then
                 fReadPIN = ValueObject
             Else
@@ -387,6 +400,7 @@ Public Class clsBT
         key = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
         key.SetValue("PIN", pin)
+        key.Close()
 
     End Sub
 
@@ -401,6 +415,7 @@ Public Class clsBT
             key = key.OpenSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
             ValueObject = key.GetValue("PINrequest")
+            key.Close()
             If Not ValueObject Is Nothing Then
                 fReadPINrequest = ValueObject
             Else
@@ -422,6 +437,7 @@ Public Class clsBT
         key = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
         key.SetValue("PINrequest", request)
+        key.Close()
 
     End Sub
 
@@ -436,6 +452,7 @@ Public Class clsBT
             key = key.OpenSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
             ValueObject = key.GetValue("Sending type")
+            key.Close()
             ' A missing value converts to 0, which is SingleFile. Any other stored integer is cast
             ' to the enum as it is, with no range check.
             type = CInt(ValueObject)
@@ -456,6 +473,7 @@ Public Class clsBT
         key = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket lite\Server")
 
         key.SetValue("Sending type", type)
+        key.Close()
 
     End Sub
 #End Region
@@ -499,8 +517,8 @@ Public Class clsBT
     End Sub
 
     ''' <summary>
-    ''' Sets fields only, without touching the registry. The first five defaults match the fallbacks
-    ''' in the read functions.
+    ''' Sets fields only, without touching the registry. The defaults match the fallbacks in the
+    ''' read functions.
     ''' </summary>
     Public Sub SetDefaultServerOptionsValues()
 
@@ -510,7 +528,7 @@ Public Class clsBT
         m_ConnectionTimeout = 50
         m_PINrequest = False
         m_PIN = "1111"
-        m_SendingType = fReadSendingType()
+        m_SendingType = eSendingType.SingleFile
 
     End Sub
 #End Region

@@ -114,12 +114,16 @@ Partial Public Class frmBluetoothServer
     End Sub
 
     ''' <summary>
-    ''' Restarts only while the listener is still listening. Otherwise nothing happens.
+    ''' Restarts only while the listener is still listening. Otherwise nothing happens. The receiving
+    ''' thread calls it, so the restart runs on the form's thread, where BtListenerStop aborts the
+    ''' receiving thread and not the one that goes on to start the new listener.
     ''' </summary>
     Private Sub RestartListener()
         If ol.IsListening Then
-            BtListenerStop()
-            BtListenerActive()
+            Me.BeginInvoke(New MethodInvoker(Sub()
+                                                  BtListenerStop()
+                                                  BtListenerActive()
+                                              End Sub))
         End If
     End Sub
 
@@ -203,12 +207,14 @@ NextInList:
                                 ' do the work in a new thread
                                 thrSending = New Thread(AddressOf BtRadioServerWelcomeSending)
                                 thrSending.Name = dev_add
-                                thrSending.Start()
                                 ' The welcome thread lowers this counter again in its Finally
                                 ' block. The increment happens here, after Start, not inside the
-                                ' thread.
-                                BTConnections.Send.Open += 1
-                                alConnectedBTdevices.Add(dev_add)
+                                ' thread, under the lock that its Finally block takes too.
+                                SyncLock alConnectedBTdevices
+                                    thrSending.Start()
+                                    BTConnections.Send.Open += 1
+                                    alConnectedBTdevices.Add(dev_add)
+                                End SyncLock
                             End If
                         Catch ex As Exception
                             Call ExLogger("frmBluetoothServer_BtDeviceDiscover_ThreadStart", Err, ex)
@@ -374,7 +380,9 @@ NextInList:
             Dim oWebRequest As ObexWebRequest
             Dim oWebResponse As ObexWebResponse
             Dim url As Uri
-            BTConnections.Send.Open += 1
+            SyncLock alConnectedBTdevices
+                BTConnections.Send.Open += 1
+            End SyncLock
             url = New Uri("obex://" & objRemoteDevice.DeviceAddress.ToString & "/" & Path.GetFileName(file_name))
 
             oWebRequest = New ObexWebRequest(url)
@@ -410,7 +418,9 @@ NextInList:
             AddToLog(eBTStatus.Sending, "Error sending.", ObexStatusCode.BadRequest.ToString)
             ExLogger("frmBluetoothServer_BTsending", Err, ex)
         Finally
-            BTConnections.Send.Open -= 1
+            SyncLock alConnectedBTdevices
+                BTConnections.Send.Open -= 1
+            End SyncLock
         End Try
 
         StatusChanged(eBTStatus.Connected)
@@ -436,7 +446,7 @@ NextInList:
             .CheckFileExists = True
             .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|" & _
                         "Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|" & _
-                        "Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|" & _
+                        "Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|" & _
                         "Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|" & _
                         "All files (*.*)|*.*"
             ' FilterIndex is 1-based, so 5 selects "All files".
@@ -455,7 +465,9 @@ NextInList:
                 Dim oWebRequest As ObexWebRequest
                 Dim oWebResponse As ObexWebResponse
                 Dim url As Uri
-                BTConnections.Send.Open += 1
+                SyncLock alConnectedBTdevices
+                    BTConnections.Send.Open += 1
+                End SyncLock
                 ' bdi and cbDevices share indices because the combo box is bound to bdi. With
                 ' nothing selected the index is -1 and the Catch handles it.
                 url = New Uri("obex://" & bdi(cbDevices.SelectedIndex).DeviceAddress.ToString & "/" & Path.GetFileName(MyReader.FileName))
@@ -485,7 +497,9 @@ NextInList:
                 AddToLog(eBTStatus.Sending, "Error sending.", ObexStatusCode.BadRequest.ToString)
                 ExLogger("frmBluetoothServer_BtRadioSending", Err, ex)
             Finally
-                BTConnections.Send.Open -= 1
+                SyncLock alConnectedBTdevices
+                    BTConnections.Send.Open -= 1
+                End SyncLock
             End Try
 
             Cursor.Current = Cursors.Default
@@ -642,11 +656,13 @@ NextInList:
             ' Index errors are still shown in the list and log but are not passed to ExLogger.
             If ex.Message <> "Index was outside the bounds of the array." Then ExLogger("frmBluetoothServer_BtRadioServerWelcomeSending", Err, ex)
         Finally
-            ' Balances the increment BtDeviceDiscover made when it started this thread.
-            BTConnections.Send.Open -= 1
-            ' Removing the address lets a later discovery pass start a new welcome thread for this
-            ' device if it is still listed as active.
-            alConnectedBTdevices.Remove(Thread.CurrentThread.Name)
+            SyncLock alConnectedBTdevices
+                ' Balances the increment BtDeviceDiscover made when it started this thread.
+                BTConnections.Send.Open -= 1
+                ' Removing the address lets a later discovery pass start a new welcome thread for
+                ' this device if it is still listed as active.
+                alConnectedBTdevices.Remove(Thread.CurrentThread.Name)
+            End SyncLock
             RefreshDevicesList()
             StatusChanged(eBTStatus.Connected)
         End Try

@@ -28,6 +28,7 @@ Partial Public Class frmBluetoothServer
         End Using
         ' GetResponse completes the push with the content written to the request stream.
         Dim response = CType(request.GetResponse, ObexWebResponse)
+        response.Close()
     End Sub
 
 #Region "Bluetooth Radio Menu"
@@ -198,7 +199,12 @@ Partial Public Class frmBluetoothServer
         ' The new state is applied to the tooltips and also saved in the settings object.
         mnuShowHints.Checked = Not mnuShowHints.Checked
         Me.ToolTip1.Active = mnuShowHints.Checked
-        BTsettings.ShowHelpHints = mnuShowHints.Checked
+        Try
+            BTsettings.ShowHelpHints = mnuShowHints.Checked
+        Catch ex As Exception
+            ' A user who may not write HKEY_LOCAL_MACHINE keeps the new state until the program ends.
+            ExLogger("frmBluetoothServer_mnuShowHints_Click", Err, ex)
+        End Try
     End Sub
 
     Private Sub mnuLogViewer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLogViewer.Click
@@ -296,6 +302,7 @@ Partial Public Class frmBluetoothServer
             ' Catch, so protection stays off.
             rk = rk.OpenSubKey("Software\Microsoft\.NETFramework\PP")
             Dim objrlm As Object = rk.GetValue("Mlu")
+            rk.Close()
             ' In VB a missing value (Nothing) compares equal to "", so an absent user name also
             ' ends the check with protection off.
             If objrlm <> "" Then
@@ -308,10 +315,11 @@ Partial Public Class frmBluetoothServer
             boolPasswordProtected = False
             Exit Sub
         End Try
-        ' check first reg key: PP, SubKey: Mlp - password
+        ' check first reg key: PP, SubKey: Mlp - the password's salted hash
         Try
             rj = rj.OpenSubKey("Software\Microsoft\.NETFramework\PP")
             Dim objrlm As Object = rj.GetValue("Mlp")
+            rj.Close()
             If objrlm <> "" Then
                 strPassPassword = objrlm
                 boolPasswordProtected = True
@@ -329,6 +337,7 @@ Partial Public Class frmBluetoothServer
         Try
             regMoveToTray = regMoveToTray.OpenSubKey("Software\QuavoVel\BlueMarket lite\Options")
             Dim reg As Object = regMoveToTray.GetValue("Auto move to tray")
+            regMoveToTray.Close()
             ' CType of Nothing gives False, and numbers and "True"/"False" strings convert; any
             ' other text throws and is caught as False.
             boolMoveToTray = CType(reg, Boolean)
@@ -343,6 +352,7 @@ Partial Public Class frmBluetoothServer
         Try
             regStartServer = regStartServer.OpenSubKey("Software\QuavoVel\BlueMarket lite\Options")
             reg = regStartServer.GetValue("Start server")
+            regStartServer.Close()
             boolServerStart = CType(reg, Boolean)
         Catch
             boolServerStart = False
@@ -381,9 +391,9 @@ Partial Public Class frmBluetoothServer
                 frmPass.ShowDialog()
                 Select Case frmPass.DialogResult
                     Case Windows.Forms.DialogResult.OK
-                        ' Option Compare Text makes both comparisons case-insensitive, for the
-                        ' user name and for the password.
-                        If strPassUserName = frmPass.txtUserName.Text And strPassPassword = frmPass.txtPassword.Text Then
+                        ' Option Compare Text makes the user name case-insensitive; the password's
+                        ' hash is compared exactly.
+                        If strPassUserName = frmPass.txtUserName.Text And String.Equals(strPassPassword, frmSettings.HashPassword(frmPass.txtPassword.Text, strPassPassword)) Then
                             'continue if password is OK
                         Else
                             MsgBox("Invalid user name or password!", vbCritical, "Password protection!")
@@ -406,7 +416,7 @@ Partial Public Class frmBluetoothServer
         ' 60 and 3600 are the label values that mean counting is off until the server starts.
         lblTdiscover.Text = 60
         lblTremember.Text = 3600
-        lblTdiscoverL.Text = BTsettings.QueryLength.Seconds
+        lblTdiscoverL.Text = BTsettings.QueryLength.TotalSeconds
         frmSp.pbMain.Value = 80
         'log product name and version number
         Dim ai As New AssemblyInfo
@@ -569,10 +579,10 @@ Partial Public Class frmBluetoothServer
         Try
             'Run Discover thread first time
             lblTdiscover.Text = 60      '60 to disable counting
-            lblTdiscoverL.Text = BTsettings.QueryLength.Seconds
+            lblTdiscoverL.Text = BTsettings.QueryLength.TotalSeconds
             pbDiscoverPause.Maximum = 60
             pbRememberPause.Maximum = 3600
-            pbDiscoverL.Maximum = BTsettings.QueryLength.Seconds
+            pbDiscoverL.Maximum = BTsettings.QueryLength.TotalSeconds
             ' The pause countdowns start before the discovery thread, so the progress bars begin
             ' counting with the first run.
             tDiscoverPause.Start()      'it has to be count this Start() first not Interval diviver
@@ -581,9 +591,8 @@ Partial Public Class frmBluetoothServer
             thrDiscovering = New System.Threading.Thread(AddressOf BtDeviceDiscover)
             thrDiscovering.Name = "Discovering"
             ' Example: a query length of 10 seconds gives 70000 ms, so each cycle is a 60-second
-            ' pause plus the inquiry time. Seconds is the seconds component of the TimeSpan (0 to
-            ' 59), so a length of 1 minute 10 seconds adds only 10.
-            tDiscoverDevices.Interval = 60000 + BTsettings.QueryLength.Seconds * 1000     ' 60 sec. + seconds from reg
+            ' pause plus the inquiry time.
+            tDiscoverDevices.Interval = 60000 + BTsettings.QueryLength.TotalSeconds * 1000     ' 60 sec. + seconds from reg
             tDiscoverDevices.Start()
             ' The thread is started right away so the first discovery does not wait a full timer
             ' interval.
@@ -701,26 +710,29 @@ Partial Public Class frmBluetoothServer
 
     Private Sub StatusChanged(ByVal state As eBTStatus)
         On Error Resume Next
-        Select Case state
-            Case eBTStatus.Searching
-                sbpRadioStatus.Text = "Searching for devices..."
-            Case eBTStatus.Receiving
-                sbpRadioStatus.Text = "...Receiving"
-            Case eBTStatus.Sending
-                sbpRadioStatus.Text = "Sending..."
-            Case eBTStatus.Connected
-                sbpRadioStatus.Text = "Connected"
-            Case eBTStatus.NotConnected
-                sbpRadioStatus.Text = "Not Connected"
-        End Select
+        ' The status bar is written on the UI thread only, in the pass that Invoke below runs there.
+        If Not pboBt.InvokeRequired Then
+            Select Case state
+                Case eBTStatus.Searching
+                    sbpRadioStatus.Text = "Searching for devices..."
+                Case eBTStatus.Receiving
+                    sbpRadioStatus.Text = "...Receiving"
+                Case eBTStatus.Sending
+                    sbpRadioStatus.Text = "Sending..."
+                Case eBTStatus.Connected
+                    sbpRadioStatus.Text = "Connected"
+                Case eBTStatus.NotConnected
+                    sbpRadioStatus.Text = "Not Connected"
+            End Select
+        End If
         'shared variable change
         BTRadioStatus = state
         ' InvokeRequired compares the thread ID of the
         ' calling thread to the thread ID of the creating thread.
         ' If these threads are different, it returns true.
         If pboBt.InvokeRequired Then
-            ' On a worker thread the status text and shared status are written first, and then the
-            ' whole method runs again on the UI thread. Both passes write the same values.
+            ' On a worker thread only the shared status is written first, and then the whole method
+            ' runs again on the UI thread, which writes the status text.
             Dim d As New StatusChangedCallback(AddressOf StatusChanged)
             pboBt.Invoke(d, New Object() {state})
         Else
@@ -743,7 +755,13 @@ Partial Public Class frmBluetoothServer
             Exit Sub
         End If
         'set new mode, If you dont have Bluetooth Customer Utility Software stack this will throw exception
-        br.Mode = mode
+        'then the menu ticks and radio info below show the mode the radio kept
+        Try
+            br.Mode = mode
+        Catch ex As Exception
+            AddToList("Error in setting radio mode!", 36)
+            ExLogger("frmBluetoothServer_BtRadioModeChanged", Err, ex)
+        End Try
         ' Read and set device mode parameters
         Select Case br.Mode
             Case RadioMode.Discoverable

@@ -122,9 +122,9 @@ Partial Public Class frmBluetoothServer
             frmPassword.ShowDialog()
             Select Case frmPassword.DialogResult
                 Case Windows.Forms.DialogResult.OK
-                    ' Option Compare Text makes both comparisons case-insensitive. Only a matching
-                    ' pair falls through to restore the window.
-                    If strPassUserName = frmPassword.txtUserName.Text And strPassPassword = frmPassword.txtPassword.Text Then
+                    ' Option Compare Text makes the user name case-insensitive; the password's hash
+                    ' is compared exactly. Only a matching pair falls through to restore the window.
+                    If strPassUserName = frmPassword.txtUserName.Text And String.Equals(strPassPassword, frmSettings.HashPassword(frmPassword.txtPassword.Text, strPassPassword)) Then
                     Else
                         MsgBox("Invalid user name or password!", MsgBoxStyle.Critical, "Password protection!")
                         Exit Sub
@@ -181,10 +181,8 @@ Partial Public Class frmBluetoothServer
             ' pause counter ticks down. Otherwise a search is running, so the pause resets to 60
             ' and the search-length counter ticks down instead.
             If thrDiscovering.ThreadState = Threading.ThreadState.WaitSleepJoin Then
-                ' TimeSpan.Seconds is only the seconds part (0–59), not the total, so a 90-second
-                ' query length shows 30.
-                Me.lblTdiscoverL.Text = BTsettings.QueryLength.Seconds()
-                Me.pbDiscoverL.Maximum = BTsettings.QueryLength.Seconds
+                Me.lblTdiscoverL.Text = BTsettings.QueryLength.TotalSeconds
+                Me.pbDiscoverL.Maximum = BTsettings.QueryLength.TotalSeconds
                 If CInt(Me.lblTdiscover.Text) > 0 Then Me.lblTdiscover.Text -= 1
                 ' The label text is the counter and is converted implicitly. A value outside the
                 ' bar's Minimum..Maximum throws, and the Catch logs it.

@@ -26,7 +26,7 @@ Public Class frmServerOptions
             .CheckFileExists = True
             .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|" & _
                 "Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|" & _
-                "Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|" & _
+                "Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|" & _
                 "Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|" & _
                 "All files (*.*)|*.*"
             ' FilterIndex is one-based, so 5 selects "All files".
@@ -89,20 +89,26 @@ Public Class frmServerOptions
     ''' Only this handler writes to BTsettings, so Back leaves the settings unchanged.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        With BTsettings
-            .WelcomeFile = txtWelcomeFile.Text
-            ' This reads the label, not TrackBar1, so it depends on TrackBar1_ValueChanged having
-            ' filled the label with a number.
-            .QueryLength = System.TimeSpan.FromSeconds(CDbl(lblDiscoveryLength.Text))
-            .ConnectionTimeout = TrackBarConn.Value
+        ' A user who may not write HKEY_LOCAL_MACHINE is told that the options were not saved.
+        Try
+            With BTsettings
+                .WelcomeFile = txtWelcomeFile.Text
+                ' This reads the label, not TrackBar1, so it depends on TrackBar1_ValueChanged having
+                ' filled the label with a number.
+                .QueryLength = System.TimeSpan.FromSeconds(CDbl(lblDiscoveryLength.Text))
+                .ConnectionTimeout = TrackBarConn.Value
 
-            .PINrequest = chkRequestPIN.Checked
-            .PIN = mtxtPIN.Text
+                .PINrequest = chkRequestPIN.Checked
+                .PIN = mtxtPIN.Text
 
-            If rbSendSingle.Checked Then .SendingType = clsBT.eSendingType.SingleFile
-            If rbSendRandom.Checked Then .SendingType = clsBT.eSendingType.Random
-            If rbSendMulti.Checked Then .SendingType = clsBT.eSendingType.MultiFile
-        End With
+                If rbSendSingle.Checked Then .SendingType = clsBT.eSendingType.SingleFile
+                If rbSendRandom.Checked Then .SendingType = clsBT.eSendingType.Random
+                If rbSendMulti.Checked Then .SendingType = clsBT.eSendingType.MultiFile
+            End With
+        Catch ex As Exception
+            ExLogger("frmServerOptions_btnOK_Click", Err, ex)
+            MsgBox("Server options could not be saved!" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "Server options")
+        End Try
     End Sub
 
     Private Sub TrackBar1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBar1.ValueChanged

@@ -50,6 +50,7 @@ Public Class frmSettings
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
         regKey.SetValue("BlueMarket lite", strAppPath + "\" + "BlueMarket lite.exe")
+        regKey.Close()
     End Sub
 
     'FUNCTION: DeleteRegAutoStart
@@ -60,6 +61,7 @@ Public Class frmSettings
             Dim regKey As RegistryKey
             regKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
             regKey.DeleteValue("BlueMarket lite")
+            regKey.Close()
         Catch
         End Try
     End Sub
@@ -73,6 +75,7 @@ Public Class frmSettings
         Try
             reg = reg.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
             If reg.GetValue("BlueMarket lite") <> "" Then chkAutoStart.Checked = True Else chkAutoStart.Checked = False
+            reg.Close()
         Catch
             chkAutoStart.Checked = False
         End Try
@@ -85,6 +88,7 @@ Public Class frmSettings
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket lite\Options")
         regKey.SetValue("Auto move to tray", chkMoveToTray.Checked)
+        regKey.Close()
     End Sub
 
     'FUNCTION: ReadRegMoveToTray
@@ -95,6 +99,7 @@ Public Class frmSettings
         Try
             reg = reg.OpenSubKey("Software\QuavoVel\BlueMarket lite\Options")
             chkMoveToTray.Checked = reg.GetValue("Auto move to tray")
+            reg.Close()
         Catch
             chkMoveToTray.Checked = False
         End Try
@@ -102,14 +107,25 @@ Public Class frmSettings
 
     'FUNCTION: WritteRegPassProtection
     '-writte informations to registry for usage with password protection
-    'Information is stored as characters. Variables: Mlu, Mlp
+    'The user name is stored as characters, the password as its salted hash. Variables: Mlu, Mlp
+    'A password box still holding the stored hash (read in ReadRegPassProtection) keeps that hash
     'Size:3 lines
     Private Sub WritteRegPassProtection()
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.CreateSubKey("Software\Microsoft\.NETFramework\PP")
         regKey.SetValue("Mlu", txtUserName.Text)
-        regKey.SetValue("Mlp", txtPassword.Text)
+        If txtPassword.Text <> regKey.GetValue("Mlp", "") Then regKey.SetValue("Mlp", HashPassword(txtPassword.Text))
+        regKey.Close()
     End Sub
+
+    'FUNCTION: HashPassword
+    '-salted PBKDF2 hash of a password, as "salt:hash"; a stored value gives the salt to check a password against it
+    Friend Shared Function HashPassword(ByVal password As String, Optional ByVal stored As String = "") As String
+        Dim salt As String = If(stored = "", Guid.NewGuid().ToString("N"), stored.Split(":"c)(0))
+        Using kdf As New Security.Cryptography.Rfc2898DeriveBytes(password, System.Text.Encoding.UTF8.GetBytes(salt), 10000, Security.Cryptography.HashAlgorithmName.SHA256)
+            Return salt & ":" & Convert.ToBase64String(kdf.GetBytes(32))
+        End Using
+    End Function
 
     'FUNCTION: DeleteRegPassProtection
     '-deletes entire pass protection informations in registry
@@ -119,12 +135,14 @@ Public Class frmSettings
             Dim regKey As RegistryKey
             regKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\.NETFramework\PP", True)
             regKey.DeleteValue("Mlu")
+            regKey.Close()
         Catch
         End Try
         Try
             Dim regKey As RegistryKey
             regKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\.NETFramework\PP", True)
             regKey.DeleteValue("Mlp")
+            regKey.Close()
         Catch
         End Try
     End Sub
@@ -143,6 +161,7 @@ Public Class frmSettings
                 txtPassword.Text = ""
                 chkPassProtection.Checked = False
             End If
+            reg.Close()
         Catch
             txtUserName.Text = ""
             txtPassword.Text = ""
@@ -158,6 +177,7 @@ Public Class frmSettings
                 txtPassword.Text = ""
                 chkPassProtection.Checked = False
             End If
+            reg2.Close()
         Catch
             txtUserName.Text = ""
             txtPassword.Text = ""
@@ -172,6 +192,7 @@ Public Class frmSettings
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket lite\Options")
         regKey.SetValue("Start server", chkServerStart.Checked)
+        regKey.Close()
     End Sub
 
     'FUNCTION: ReadRegStartServer
@@ -182,6 +203,7 @@ Public Class frmSettings
         Try
             reg = reg.OpenSubKey("Software\QuavoVel\BlueMarket lite\Options")
             chkServerStart.Checked = reg.GetValue("Start server")
+            reg.Close()
         Catch
             chkServerStart.Checked = False
         End Try
@@ -196,6 +218,7 @@ Public Class frmSettings
         regKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\PCHealth\ErrorReporting")
         regKey.SetValue("DoReport", CInt(DoReport))
         regKey.SetValue("ShowUI", CInt(DoReport))
+        regKey.Close()
     End Sub
 
     'FUNCTION: ReadRegErrorReporting
@@ -206,6 +229,7 @@ Public Class frmSettings
         Try
             reg = reg.OpenSubKey("SOFTWARE\Microsoft\PCHealth\ErrorReporting")
             boolErrorReporting = reg.GetValue("DoReport")
+            reg.Close()
         Catch
             boolErrorReporting = True
         End Try
@@ -227,18 +251,24 @@ Public Class frmSettings
     'MENU OK BUTTON CLICK
     'Programm the ending actions for this form
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        'Values write
-        BTsettings.InboxFolderPath = txtInboxFolderPath.Text
-        BTsettings.OutboxFolderPath = txtOutboxFolderPath.Text
-        'Registry stuff
-        WritteAllRegValues()
-        If boolErrorReporting Then
-            Dim MBResult As MsgBoxResult = MsgBox("Your Windows Error Reporting settings is currently turned ON." + vbCrLf + "To enable 'Auto-recovery' work without possible problems, this need to be turned OFF!" + vbCrLf + vbCrLf + "Would you like to turn it OFF?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "Error Reporting")
-            Select Case MBResult
-                Case MsgBoxResult.Yes
-                    WritteRegErrorReporting(False)
-            End Select
-        End If
+        'A user who may not write HKEY_LOCAL_MACHINE is told that the settings were not saved
+        Try
+            'Values write
+            BTsettings.InboxFolderPath = txtInboxFolderPath.Text
+            BTsettings.OutboxFolderPath = txtOutboxFolderPath.Text
+            'Registry stuff
+            WritteAllRegValues()
+            If boolErrorReporting Then
+                Dim MBResult As MsgBoxResult = MsgBox("Your Windows Error Reporting settings is currently turned ON." + vbCrLf + "To enable 'Auto-recovery' work without possible problems, this need to be turned OFF!" + vbCrLf + vbCrLf + "Would you like to turn it OFF?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "Error Reporting")
+                Select Case MBResult
+                    Case MsgBoxResult.Yes
+                        WritteRegErrorReporting(False)
+                End Select
+            End If
+        Catch ex As Exception
+            ExLogger("frmSettings_btnOK_Click", Err, ex)
+            MsgBox("Settings could not be saved!" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "Settings")
+        End Try
     End Sub
 
     'MENU DEFAULT BUTTON CLICK

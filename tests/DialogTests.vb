@@ -83,6 +83,8 @@ Public Class DialogJobTests
         form.mnuSettings.PerformClick()
         Assert.StartsWith("Error Reporting: ", errorReporting())
         Assert.True(CBool(Field(form, "boolPasswordProtected")))
+        Dim stored = CStr(Registry.LocalMachine.OpenSubKey("Software\Microsoft\.NETFramework\PP").GetValue("Mlp"))
+        Assert.DoesNotContain("secret", stored)
         Assert.Equal(folder & "/in", CType(Field(form, "BTsettings"), clsBT).InboxFolderPath)
 
         Dim shown As New List(Of String)
@@ -96,10 +98,15 @@ Public Class DialogJobTests
                                       f.btnCancel.PerformClick()
                                   End Sub)
         form.mnuSettings.PerformClick()
-        Assert.Equal({"True True True True admin secret " & folder & "/in " & folder & "/out",
+        Assert.Equal({"True True True True admin " & stored & " " & folder & "/in " & folder & "/out",
                       "False False False True " & folder & "/in",
                       "False False False False " & folder & "/in",
                       "False False False False " & AppPath & "\Inbox"}, shown)
+
+        ' A password box that still holds the stored hash keeps it on OK.
+        WhenShown(Of frmSettings)(Sub(f) f.btnOK.PerformClick())
+        form.mnuSettings.PerformClick()
+        Assert.Equal(stored, Registry.LocalMachine.OpenSubKey("Software\Microsoft\.NETFramework\PP").GetValue("Mlp"))
 
         Dim protection As Func(Of String) = Nothing
         WhenShown(Of frmSettings)(Sub(f)

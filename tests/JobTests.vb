@@ -42,7 +42,7 @@ Public Class JobTests
     Public Sub PasswordProtection_RightPairOpensTheFormAndTheTrayIconRefusesAWrongOne()
         Using key = Registry.LocalMachine.CreateSubKey("Software\Microsoft\.NETFramework\PP")
             key.SetValue("Mlu", "admin")
-            key.SetValue("Mlp", "secret")
+            key.SetValue("Mlp", frmSettings.HashPassword("secret"))
         End Using
         WhenShown(Of frmPassword)(Sub(f)
                                       f.txtUserName.Text = "admin"
@@ -55,9 +55,12 @@ Public Class JobTests
         Assert.True(form.Visible)
         Assert.Equal(RadioA, form.txtBTDeviceAddress.Text)
 
+        ' Were a wrong password let through, restoring the window would run Load again under Mono;
+        ' with this it moves the window back to the tray instead of asking once more.
+        Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket lite\Options").SetValue("Auto move to tray", True)
         WhenShown(Of frmPassword)(Sub(f)
                                       f.txtUserName.Text = "admin"
-                                      f.txtPassword.Text = "wrong"
+                                      f.txtPassword.Text = "SECRET"
                                       f.btnOK.PerformClick()
                                   End Sub)
         Dim message = NextMessageBox()
@@ -109,6 +112,15 @@ Public Class JobTests
         Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(Path.Combine(Inbox, "photo.jpg")))
         Assert.True(Eventually(Function() ListLines().Contains("Received from: " & RadioB & " - Name:photo.jpg - Length:3000")))
         Assert.Contains("Receiving, " & RadioB & ", photo.jpg = OK", Log())
+
+        ' A push that cannot be stored restarts the listener, which takes the next push.
+        Directory.Delete(Inbox, True)
+        Assert.ThrowsAny(Of Exception)(Sub() Push(RadioB, RadioA, file))
+        Assert.True(Eventually(Function() ListLines().Contains("Error in receiving object!")))
+        Directory.CreateDirectory(Inbox)
+        Assert.True(Eventually(Function() form.lstLog.Items.Cast(Of String).Count(Function(l) l.EndsWith("Listener activated.")) = 2))
+        Assert.Equal(ObexStatusCode.OK, Push(RadioB, RadioA, file))
+        Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(Path.Combine(Inbox, "photo.jpg")))
 
         form.mnuBtRadioReceiveStop.PerformClick()
         Assert.True(form.mnuBtRadioReceiveStart.Enabled)
