@@ -1,4 +1,0 @@
-Partial Class frmBluetoothServer
-    Inherits System.Windows.Forms.Form
-
-End Class
