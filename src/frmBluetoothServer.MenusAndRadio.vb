@@ -64,12 +64,12 @@ Partial Public Class frmBluetoothServer
     Private Sub mnuBtDeviceDiscover_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBtDeviceDiscover.Click
         ' Discovery needs a radio; without one, only a message is logged.
         If br Is Nothing Then
-            AddToList("Device not connected!", 36)
+            AddToList("Device not connected!", ObexStatusCode.NoContent)
             Exit Sub
         End If
         StatusChanged(eBTStatus.Searching)
         Cursor.Current = Cursors.WaitCursor
-        AddToList("Discovering Devices...", 36)
+        AddToList("Discovering Devices...", ObexStatusCode.NoContent)
         Try
             ' The Finally block takes the counter back down, so it returns to its previous value
             ' even when discovery throws.
@@ -93,10 +93,10 @@ Partial Public Class frmBluetoothServer
             ' them. Assigning the source selects the first device and raises SelectedIndexChanged,
             ' which reads that device's info.
             cbDevices.DataSource = bdi
-            AddToList("Done, " & bdi.Length & " Devices found.", 36)
+            AddToList("Done, " & bdi.Length & " Devices found.", ObexStatusCode.NoContent)
             AddToLog(eBTStatus.Searching, "Devices found.: ", bdi.Length)
         Catch ex As Exception
-            AddToList("Error in devices discover!", 36)
+            AddToList("Error in devices discover!", ObexStatusCode.NoContent)
             AddToLog(eBTStatus.Searching, "Error in devices discover!")
             ErrorLogger("frmBluetoothServer_mnuBtDeviceDiscover_Click", Err)
         Finally
@@ -121,7 +121,7 @@ Partial Public Class frmBluetoothServer
 
     Private Sub mnuBtRadioSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBtRadioSend.Click
         If br Is Nothing Then
-            AddToList("Device not connected!", 36)
+            AddToList("Device not connected!", ObexStatusCode.NoContent)
             Exit Sub
         End If
         BtRadioSending()
@@ -496,7 +496,7 @@ Partial Public Class frmBluetoothServer
             br = BluetoothRadio.PrimaryRadio
             If br Is Nothing Then
                 StatusChanged(eBTStatus.NotConnected)
-                AddToList("Your device uses an unsupported Bluetooth software stack or Bluetooth dongle is not connected!", 36)
+                AddToList("Your device uses an unsupported Bluetooth software stack or Bluetooth dongle is not connected!", ObexStatusCode.NoContent)
                 ClearRadioInfoBoxes()
             Else
                 bc = New BluetoothClient
@@ -516,12 +516,12 @@ Partial Public Class frmBluetoothServer
                         mnuBtRadioModePowerOff.Checked = True
                 End Select
                 StatusChanged(eBTStatus.Connected)
-                AddToList("Device connected!", 36)
+                AddToList("Device connected!", ObexStatusCode.NoContent)
                 BtRadioReadInfo()
             End If
         Catch ex As Exception
             StatusChanged(eBTStatus.NotConnected)
-            AddToList("Error in BT radio initialization!", 36)
+            AddToList("Error in BT radio initialization!", ObexStatusCode.NoContent)
             ClearRadioInfoBoxes()
             ErrorLogger("frmBluetoothServer_RadioInitialization", Err)
         End Try
@@ -554,12 +554,12 @@ Partial Public Class frmBluetoothServer
             br = BluetoothRadio.PrimaryRadio
             If br Is Nothing Then
                 StatusChanged(eBTStatus.NotConnected)
-                AddToList("Bluetooth dongle is not connected!", 36)
+                AddToList("Bluetooth dongle is not connected!", ObexStatusCode.NoContent)
                 ClearRadioInfoBoxes()
             End If
         Catch ex As Exception
             StatusChanged(eBTStatus.NotConnected)
-            AddToList("Error in BT radio initialization!", 36)
+            AddToList("Error in BT radio initialization!", ObexStatusCode.NoContent)
             ClearRadioInfoBoxes()
             ErrorLogger("frmBluetoothServer_RadioReInitialization", Err)
         End Try
@@ -571,7 +571,7 @@ Partial Public Class frmBluetoothServer
 
     Private Sub ServerStart()
         If br Is Nothing Then
-            AddToList("Device not connected! Try to initialize radio again (click Refresh button)...", 36)
+            AddToList("Device not connected! Try to initialize radio again (click Refresh button)...", ObexStatusCode.NoContent)
             Exit Sub
         End If
         'make timers and threads
@@ -632,12 +632,12 @@ Partial Public Class frmBluetoothServer
 
     Private Sub btnDiscover_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDiscover.Click
         If br Is Nothing Then
-            AddToList("Device not connected!", 36)
+            AddToList("Device not connected!", ObexStatusCode.NoContent)
             Exit Sub
         End If
         StatusChanged(eBTStatus.Searching)
         Cursor.Current = Cursors.WaitCursor
-        AddToList("Discovering Devices...", 36)
+        AddToList("Discovering Devices...", ObexStatusCode.NoContent)
         Try
             BTConnections.Discover.Open += 1
 
@@ -655,11 +655,11 @@ Partial Public Class frmBluetoothServer
             cbDevices.DisplayMember = "DeviceName"
             cbDevices.ValueMember = "DeviceAddress"
             cbDevices.DataSource = bdi
-            AddToList("Done, " & bdi.Length & " Devices found.", 36)
+            AddToList("Done, " & bdi.Length & " Devices found.", ObexStatusCode.NoContent)
             AddToLog(eBTStatus.Searching, "Devices found.: ", bdi.Length)
             StatusChanged(eBTStatus.Connected)
         Catch ex As Exception
-            AddToList("Error in devices discover!", 36)
+            AddToList("Error in devices discover!", ObexStatusCode.NoContent)
             AddToLog(eBTStatus.Searching, "Error in devices discover!")
             StatusChanged(eBTStatus.Connected)      'dali da je profunkcionisalo i odradilo svoje, i da nije daj connected!!!
             ErrorLogger("frmBluetoothServer_btnDiscover_Click", Err)
@@ -685,9 +685,9 @@ Partial Public Class frmBluetoothServer
             ' stay in call order.
             lstLog.Invoke(d, New Object() {message, status})
         Else
-            ' 36 is the value every call in this form passes for plain messages; any other status
-            ' is appended by name.
-            If status = 36 Then
+            ' NoContent is the status that plain messages pass; any other status is appended by
+            ' name.
+            If status = ObexStatusCode.NoContent Then
                 'write only message withou status - that makes for faster data writing
                 lstLog.Items.Insert(0, DateTime.Now.ToString & ": " & message)
             Else    'write everything
@@ -759,7 +759,7 @@ Partial Public Class frmBluetoothServer
         Try
             br.Mode = mode
         Catch ex As Exception
-            AddToList("Error in setting radio mode!", 36)
+            AddToList("Error in setting radio mode!", ObexStatusCode.NoContent)
             ExLogger("frmBluetoothServer_BtRadioModeChanged", Err, ex)
         End Try
         ' Read and set device mode parameters
@@ -783,15 +783,15 @@ Partial Public Class frmBluetoothServer
     Private Sub BtRadioReadInfo()
         Try
             If br Is Nothing Then
-                AddToList("Your device uses an unsupported Bluetooth software stack", 36)
+                AddToList("Your device uses an unsupported Bluetooth software stack", ObexStatusCode.NoContent)
             Else
                 'Radio Info
-                lblBTManufacturer.Text = CStr(br.Manufacturer.ToString)
-                lblBTClassOfDevice.Text = CStr(br.ClassOfDevice.Device.ToString)
+                lblBTManufacturer.Text = br.Manufacturer.ToString
+                lblBTClassOfDevice.Text = br.ClassOfDevice.Device.ToString
                 lblBTDeviceSupported.Text = CStr(BluetoothRadio.IsSupported)
                 lblBTDeviceName.Text = br.Name
                 txtBTDeviceAddress.Text = br.LocalAddress.ToString
-                lblBTDeviceMode.Text = CType(br.Mode.ToString, String)
+                lblBTDeviceMode.Text = br.Mode.ToString
             End If
         Catch ex As Exception
             ExLogger("frmBluetoothServer_BtRadioReadInfo", Err, ex)
