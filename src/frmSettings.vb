@@ -71,7 +71,6 @@ Public Class frmSettings
     'Size:5 lines
     Private Sub ReadRegAutoStart()
         Dim reg As RegistryKey = Registry.LocalMachine
-        Dim reg2 As RegistryKey = Registry.LocalMachine
         Try
             reg = reg.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
             If reg.GetValue("BlueMarket lite") <> "" Then chkAutoStart.Checked = True Else chkAutoStart.Checked = False
@@ -316,11 +315,10 @@ Public Class frmSettings
     End Sub
 
     Private Sub chkPassProtection_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPassProtection.CheckedChanged
-        Dim ImageState As Boolean = True
         Select Case chkPassProtection.Checked
             Case False
                 chkPassProtection.ImageIndex = 1
-            Case ImageState
+            Case True
                 chkPassProtection.ImageIndex = 0
         End Select
     End Sub
