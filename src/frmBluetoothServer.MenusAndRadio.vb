@@ -710,8 +710,17 @@ Partial Public Class frmBluetoothServer
 
     Private Sub StatusChanged(ByVal state As eBTStatus)
         On Error Resume Next
-        ' The status bar is written on the UI thread only, in the pass that Invoke below runs there.
-        If Not pboBt.InvokeRequired Then
+        'shared variable change
+        BTRadioStatus = state
+        ' InvokeRequired compares the thread ID of the
+        ' calling thread to the thread ID of the creating thread.
+        ' If these threads are different, it returns true.
+        If pboBt.InvokeRequired Then
+            ' On a worker thread only the shared status is written first, and then the whole method
+            ' runs again on the UI thread, which writes the status text.
+            Dim d As New StatusChangedCallback(AddressOf StatusChanged)
+            pboBt.Invoke(d, New Object() {state})
+        Else
             Select Case state
                 Case eBTStatus.Searching
                     sbpRadioStatus.Text = "Searching for devices..."
@@ -724,18 +733,6 @@ Partial Public Class frmBluetoothServer
                 Case eBTStatus.NotConnected
                     sbpRadioStatus.Text = "Not Connected"
             End Select
-        End If
-        'shared variable change
-        BTRadioStatus = state
-        ' InvokeRequired compares the thread ID of the
-        ' calling thread to the thread ID of the creating thread.
-        ' If these threads are different, it returns true.
-        If pboBt.InvokeRequired Then
-            ' On a worker thread only the shared status is written first, and then the whole method
-            ' runs again on the UI thread, which writes the status text.
-            Dim d As New StatusChangedCallback(AddressOf StatusChanged)
-            pboBt.Invoke(d, New Object() {state})
-        Else
             'set new picture
             pboBt.Image = ImageList1.Images.Item(BTRadioStatus)
             Me.Update()
